@@ -208,7 +208,7 @@ Public Class cTicketPrinter
                     ' Waits for the copy so the file has reached the port before returning.
                     Shell(cmd, AppWinStyle.Hide, True)
                 Catch ex As Exception
-                    Syvoza.slTools.SyvozaMessage.Show(String.Format(My.Resources.TxtErreurDImpressionSurLePort10VerifiezQueLImprimanteEstBienConnecteeSurCePort02, vbCrLf, MyPoste.ProductEtiqFileFormatPort, ex.Message), My.Resources.TxtErreurDImpression, Syvoza.slTools.SyvozaMessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Syvoza.slTools.SyvozaMessage.Show(String.Format(My.Resources.TxtErreurDImpressionSurLePort10VerifiezQueLImprimanteEstBienConnecteeSurCePort02, vbCrLf, gTicketOptMgr.PortName, ex.Message), My.Resources.TxtErreurDImpression, Syvoza.slTools.SyvozaMessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
         End If
@@ -245,7 +245,7 @@ Public Class cTicketPrinter
                     tr.TraceVar("cmd", cmd)
                     Shell(cmd, AppWinStyle.Hide, True)
                 Catch ex As Exception
-                    Syvoza.slTools.SyvozaMessage.Show(String.Format(My.Resources.TxtErreurDImpressionSurLePort10VerifiezQueLImprimanteEstBienConnecteeSurCePort02, vbCrLf, MyPoste.ProductEtiqFileFormatPort, ex.Message), My.Resources.TxtErreurDImpression, Syvoza.slTools.SyvozaMessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Syvoza.slTools.SyvozaMessage.Show(String.Format(My.Resources.TxtErreurDImpressionSurLePort10VerifiezQueLImprimanteEstBienConnecteeSurCePort02, vbCrLf, gTicketOptMgr.PortName, ex.Message), My.Resources.TxtErreurDImpression, Syvoza.slTools.SyvozaMessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
         End If

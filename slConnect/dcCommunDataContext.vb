@@ -6,8 +6,15 @@
 Public Class dcCommunDataContext
     Inherits System.Data.Linq.DataContext
 
+    Private ReadOnly database As IDbConnection
+
     Public Sub New(ByVal connection As String)
-        MyBase.New(OpenDatabase(connection))
+        Me.New(OpenDatabase(connection))
+    End Sub
+
+    Private Sub New(ByVal database As IDbConnection)
+        MyBase.New(database)
+        Me.database = database
     End Sub
 
     Private Shared Function OpenDatabase(ByVal connection As String) As IDbConnection
@@ -21,7 +28,7 @@ Public Class dcCommunDataContext
     End Function
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing Then Connection.Dispose()
+        If disposing Then database.Dispose()
         MyBase.Dispose(disposing)
     End Sub
 

@@ -54,6 +54,14 @@ Public MustInherit Class DialogTest
         Find(Of Button)(f, name).PerformClick()
     End Sub
 
+    Protected Const WM_KEYDOWN As Integer = &H100, WM_CHAR As Integer = &H102
+
+    ''' <summary>A key reaching the control as from the keyboard, before the control handles it.</summary>
+    Protected Shared Sub Press(ByVal target As Control, ByVal msg As Integer, ByVal key As Integer)
+        Dim args() As Object = {Message.Create(target.Handle, msg, New IntPtr(key), IntPtr.Zero)}
+        GetType(Control).GetMethod("ProcessKeyMessage", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, args)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         guard.Dispose()
         If failure IsNot Nothing Then Throw New Exception("Dialog driving failed", failure)

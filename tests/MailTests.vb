@@ -3,9 +3,9 @@ Public Class MailTests
 
     <Fact>
     Public Sub J1_ContentIsRememberedUnlessTheCallerSuppliesIt()
-        Dim instructionsShown As New List(Of Boolean)
+        Dim instructionsShown As New List(Of Boolean), title As String = "Relance " & Guid.NewGuid.ToString
         WhenShown("frmMailContent", Sub(f)
-                                        Find(Of TextBox)(f, "tbMailTitle").Text = "Relance"
+                                        Find(Of TextBox)(f, "tbMailTitle").Text = title
                                         Find(Of TextBox)(f, "tbMailMessage").Text = "Bonjour"
                                         instructionsShown.Add(Find(Of Label)(f, "lblInstructions").Visible)
                                         Click(f, "btOK")
@@ -26,7 +26,7 @@ Public Class MailTests
                                     End Sub)
         Using dlg As New frmMailContent With {.Instructions = "Choisissez le texte"}
             dlg.ShowDialog()
-            Assert.Equal("Relance", dlg.Subject)
+            Assert.Equal(title, dlg.Subject)
             Assert.Equal("Bonjour", dlg.Message)
             Assert.Equal({False, True}, instructionsShown)
             Assert.True(optionsOpened)
@@ -36,13 +36,14 @@ Public Class MailTests
         Using dlg As New frmMailContent With {.Subject = "Facture 12"}
             dlg.ShowDialog()
             Assert.Equal("Facture 12", dlg.Subject)
-            Assert.Equal("Relance", gDialogOptMgr.GetOption(dlg, "MailTitle", ""))
+            Assert.Equal(title, gDialogOptMgr.GetOption(dlg, "MailTitle", ""))
         End Using
     End Sub
 
     <Fact>
     Public Sub J2_OptionsAreSavedOnOkAndABadPortKeepsTheDialogOpen()
         MyPoste.SMTPServer = "ancien"
+        MyPoste.SMTPPort = 25
         MyPoste.SMTPUseAuth = False
         Dim refused As Func(Of String) = Nothing, openAfterRefusal As Boolean, authFollows As Boolean
         WhenShown("frmMailOptions", Sub(f)

@@ -24,12 +24,12 @@ listening 2525 || { nohup python3 -u -m smtpd -n -c DebuggingServer 127.0.0.1:25
 # Receipt printer on 127.0.0.1:9100, which writes each job to syvoza-receipt.bin
 listening 9100 || { nohup mono stubs/bin/ReceiptPrinter.exe 9100 "$tmp/syvoza-receipt.bin" >/dev/null 2>&1 & }
 # CUPS with the raw queue SyvozaTicket, the USB ticket printer of the tests
-lpstat -r 2>/dev/null | grep -q "is running" || { cupsd; sleep 1; }
-lpstat -p SyvozaTicket >/dev/null 2>&1 || lpadmin -p SyvozaTicket -E -v socket://127.0.0.1:9100 -m raw 2>/dev/null
-for i in $(seq 50); do listening 2525 && listening 9100 && break; sleep 0.2; done
+lpstat -r 2>/dev/null | grep -q "is running" || cupsd
+for i in $(seq 50); do listening 2525 && listening 9100 && lpstat -r | grep -q "is running" && break; sleep 0.2; done
+lpstat -p SyvozaTicket >/dev/null 2>&1 || lpadmin -p SyvozaTicket -E -v socket://127.0.0.1:9100 -m raw
 
 runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net452/xunit.console.exe
-PATH="$PWD/stubs/bin:$PATH" xvfb-run -a mono "$runner" tests/bin/Debug/net48/SyvozaslCommun.Tests.dll -parallel none -noshadow | tee "$tmp/syvoza-tests.log"
+PATH="$PWD/stubs/bin:$PATH" xvfb-run -a mono "$runner" tests/bin/Debug/net48/SyvozaslCommun.Tests.dll -parallel none -noshadow | tee "$tmp/syvoza-tests.log" || true
 summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*' "$tmp/syvoza-tests.log" | tail -1)
 total=$(echo "$summary" | sed 's/Total: \([0-9]*\).*/\1/'); failed=$(echo "$summary" | sed 's/.*Failed: \([0-9]*\)/\1/')
 errors=$(echo "$summary" | sed 's/.*Errors: \([0-9]*\),.*/\1/')

@@ -137,13 +137,24 @@ Public Class TicketPrinterTests
     End Sub
 
     <Fact>
-    Public Sub SpoolerRefusalIsReportedWithThePrinterName()
+    Public Sub FailedSendsNameTheUsbPrinterOrThePort()
         gTicketOptMgr.USBPrinterName = "ImprimanteAbsente"
-        Dim message As Func(Of String) = NextMessage()
+        Dim messages As New List(Of Func(Of String)) From {NextMessage()}
         Using p As New cTicketPrinter
             p.EndTicket()
         End Using
-        Assert.StartsWith("Erreur d'impression: Erreur d'impression vers ImprimanteAbsente.", message())
+        ' The port is written through cmd.exe, which this machine lacks, so both sends fail.
+        gTicketOptMgr.UseUSBPrinter = False
+        gTicketOptMgr.PortName = "LPT1"
+        For Each send As Action(Of cTicketPrinter) In {Sub(p As cTicketPrinter) p.EndTicket(), Sub(p As cTicketPrinter) p.OpenDrawer()}
+            messages.Add(NextMessage())
+            Using p As New cTicketPrinter
+                send(p)
+            End Using
+        Next
+        Assert.StartsWith("Erreur d'impression: Erreur d'impression vers ImprimanteAbsente.", messages(0)())
+        Assert.Contains("port LPT1.", messages(1)())
+        Assert.Contains("port LPT1.", messages(2)())
     End Sub
 
     <Fact>

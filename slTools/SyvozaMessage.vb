@@ -41,7 +41,7 @@ Public NotInheritable Class SyvozaMessage
     End Function
 End Class
 
-''' <summary>A small window that tells what is running until it is hidden.</summary>
+''' <summary>A small window that tells what is running until it is closed.</summary>
 Public Class frmStatus
     Inherits Form
 

@@ -47,7 +47,7 @@ Public Class frmMailOptions
             oStatus.Show("Test d'envoi en cours ...")
             ' A returned Nothing means the send succeeded.
             Dim oError As Exception = cMailSend.SendMail(sDest, "Test d'envoi Syvoza", "Message de test des paramètres d'envoi de mails", Nothing, "", False)
-            oStatus.Hide()
+            oStatus.Close()
             If oError Is Nothing Then
                 SyvozaMessage.Show("L'envoi du mail à réussi, veuillez vérifier que vous l'avez bien reçu.", "Succès")
             Else

@@ -85,7 +85,7 @@ Public Class MailTests
         Dim log As String = IO.Path.Combine(IO.Path.GetTempPath(), "syvoza-smtpd.log")
         Dim subject As String = "Test d'envoi Syvoza"
         Dim before As Integer = CountOf(log, subject)
-        Dim success As Func(Of String) = Nothing, statusShown, cancelStopped As Boolean
+        Dim success As Func(Of String) = Nothing, statusLeftOpen, cancelStopped As Boolean
         WhenShown("frmMailOptions", Sub(f)
                                         Find(Of TextBox)(f, "tbEmail").Text = "caisse@syvoza.test"
                                         Find(Of TextBox)(f, "tbSMTP").Text = "127.0.0.1"
@@ -101,14 +101,14 @@ Public Class MailTests
                                                                   DirectCast(i.AcceptButton, Button).PerformClick()
                                                               End Sub)
                                         Click(f, "btTest")
-                                        statusShown = Application.OpenForms.Cast(Of Form).Any(Function(o) o.Name = "frmStatus")
+                                        statusLeftOpen = Application.OpenForms.Cast(Of Form).Any(Function(o) o.Name = "frmStatus")
                                         Click(f, "btCancel")
                                     End Sub)
         Using dlg As New frmMailOptions
             dlg.ShowDialog()
         End Using
         Assert.True(cancelStopped)
-        Assert.True(statusShown)
+        Assert.False(statusLeftOpen)
         Assert.Contains("réussi", success())
         For i As Integer = 1 To 50
             If CountOf(log, subject) > before Then Exit For

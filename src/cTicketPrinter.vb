@@ -52,8 +52,8 @@ Public Class cTicketPrinter
                 tr.TraceVar("COM portName", gTicketOptMgr.PortName, TraceLevel.Verbose)
                 moRS232 = My.Computer.Ports.OpenSerialPort(gTicketOptMgr.PortName)
                 ' If the port did not open, the printer is not initialised. Exceptions are only
-                ' traced, which can leave neither a port nor a file, and SendCmd then drops all
-                ' output.
+                ' traced, which can leave neither a port nor a file: SendCmd then drops all output
+                ' and IsOpen reports False.
                 If moRS232.IsOpen Then
                     Dim cfg As New cCOMPortConfig(gTicketOptMgr.PortConfig)
                     With moRS232
@@ -107,10 +107,10 @@ Public Class cTicketPrinter
 
     Public ReadOnly Property IsOpen() As Boolean
         Get
-            ' With no serial port (file, USB or screen output) this is always True. Only a COM
-            ' port that failed to open reports False.
+            ' With no serial port (file, USB or screen output) this is True when the output file
+            ' is defined. A COM port that failed to open reports False.
             If moRS232 Is Nothing Then
-                Return True
+                Return printOutputFile IsNot Nothing
             End If
             Return moRS232.IsOpen
         End Get
@@ -198,6 +198,7 @@ Public Class cTicketPrinter
                         Shell(String.Format("TicketPrintImage.exe ""{0}"" ""{1}""", gTicketOptMgr.USBPrinterName, res), AppWinStyle.Hide, True)
                     End If
                     cRawPrinterHelper.SendFileToPrinter(gTicketOptMgr.USBPrinterName, printOutputFile)
+                    DefinePrintOutputFile()
                 Catch ex As Exception
                     Syvoza.slTools.SyvozaMessage.Show(String.Format("Erreur d'impression vers {0}. Vérifiez que l'imprimante est bien connectée sur un port USB.", gTicketOptMgr.USBPrinterName), ex.Message, My.Resources.TxtErreurDImpression, SyvozaMessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
@@ -207,6 +208,7 @@ Public Class cTicketPrinter
                     tr.TraceVar("cmd", cmd)
                     ' Waits for the copy so the file has reached the port before returning.
                     Shell(cmd, AppWinStyle.Hide, True)
+                    DefinePrintOutputFile()
                 Catch ex As Exception
                     Syvoza.slTools.SyvozaMessage.Show(String.Format(My.Resources.TxtErreurDImpressionSurLePort10VerifiezQueLImprimanteEstBienConnecteeSurCePort02, vbCrLf, gTicketOptMgr.PortName, ex.Message), My.Resources.TxtErreurDImpression, Syvoza.slTools.SyvozaMessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
@@ -236,6 +238,7 @@ Public Class cTicketPrinter
             If gTicketOptMgr.UseUSBPrinter Then
                 Try
                     cRawPrinterHelper.SendFileToPrinter(gTicketOptMgr.USBPrinterName, printOutputFile)
+                    DefinePrintOutputFile()
                 Catch ex As Exception
                     Syvoza.slTools.SyvozaMessage.Show(String.Format("Erreur d'impression vers {0}. Vérifiez que l'imprimante est bien connectée sur un port USB.", gTicketOptMgr.USBPrinterName), ex.Message, My.Resources.TxtErreurDImpression, SyvozaMessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
@@ -244,6 +247,7 @@ Public Class cTicketPrinter
                     Dim cmd As String = String.Format("{0}\cmd.exe /c type ""{1}"" > {2}", Environment.GetFolderPath(Environment.SpecialFolder.System), printOutputFile, gTicketOptMgr.PortName)
                     tr.TraceVar("cmd", cmd)
                     Shell(cmd, AppWinStyle.Hide, True)
+                    DefinePrintOutputFile()
                 Catch ex As Exception
                     Syvoza.slTools.SyvozaMessage.Show(String.Format(My.Resources.TxtErreurDImpressionSurLePort10VerifiezQueLImprimanteEstBienConnecteeSurCePort02, vbCrLf, gTicketOptMgr.PortName, ex.Message), My.Resources.TxtErreurDImpression, Syvoza.slTools.SyvozaMessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
@@ -305,8 +309,8 @@ Public Class cTicketPrinter
                 ' are not written, so the viewer gets mostly text.
                 If Not gTicketOptMgr.PortName.ToUpper.StartsWith("SCR") OrElse Not str.StartsWith(charEsc) Then
                     ' Bytes are appended, never overwritten, so the file grows across calls until
-                    ' DefinePrintOutputFile recreates it.
-                    Dim buf(Len(str)) As Byte
+                    ' DefinePrintOutputFile recreates it once it has gone to a printer or port.
+                    Dim buf(Len(str) - 1) As Byte
                     Dim i As Integer
                     For i = 1 To Len(str)
                         buf(i - 1) = Asc(Mid(str, i, 1))

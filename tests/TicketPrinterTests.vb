@@ -59,14 +59,15 @@ Public Class TicketPrinterTests
                 p.PrintSepLine()
                 p.PrintBarCode("3012345678901")
                 p.PrintFooter(False)
+                Dim body As String = Written()
                 p.EndTicket()
                 Dim ticket As String = Awaited(Receipt)
-                Assert.Equal(Written(), ticket)
+                Assert.StartsWith(body, ticket)
                 For Each part As String In {"15/12/2026 10:30" & LF, "CAVE SYVOZA" & LF, "Vin rouge", "12,50 EUR" & LF, "Sous-total", "Total      15,00 EUR" & LF,
                                             New String("-"c, 40) & LF, GS & "kC" & ChrW(13) & "3012345678901", "Merci de votre visite" & LF}
                     Assert.Contains(part, ticket)
                 Next
-                Assert.EndsWith(ESC & "d" & ChrW(3) & ChrW(0) & ESC & "!" & ChrW(0) & ChrW(0) & ESC & "a" & ChrW(0) & ChrW(0) & GS & "VB", ticket.TrimEnd(ChrW(0)))
+                Assert.EndsWith(ESC & "d" & ChrW(3) & ESC & "!" & ChrW(0) & ESC & "a" & ChrW(0) & GS & "VB" & ChrW(0), ticket)
             End Using
             Assert.Equal("SyvozaTicket | " & image & LF, Awaited(imageLog))
         Finally
@@ -91,11 +92,26 @@ Public Class TicketPrinterTests
     End Sub
 
     <Fact>
-    Public Sub J8_DrawerPulseReachesThePrinter()
+    Public Sub J8_DrawerPulseReachesThePrinterAfterTheTicketAlone()
         Using p As New cTicketPrinter
+            p.PrintLn("Vin rouge")
+            p.EndTicket()
+            Assert.Contains("Vin rouge", Awaited(Receipt))
+            IO.File.Delete(Receipt)
             p.OpenDrawer()
         End Using
-        Assert.Contains(ESC & "p" & ChrW(0) & "<x", Awaited(Receipt))
+        Dim drawer As String = Awaited(Receipt)
+        Assert.Contains(ESC & "p" & ChrW(0) & "<x", drawer)
+        Assert.DoesNotContain("Vin rouge", drawer)
+    End Sub
+
+    <Fact>
+    Public Sub ComPortThatCannotOpenIsNotReportedOpen()
+        gTicketOptMgr.UseUSBPrinter = False
+        gTicketOptMgr.PortName = "COM99"
+        Using p As New cTicketPrinter
+            Assert.False(p.IsOpen)
+        End Using
     End Sub
 
     <Fact>
@@ -109,7 +125,7 @@ Public Class TicketPrinterTests
         Assert.Contains(ESC & "V" & ChrW(1), cheque)
         Assert.Contains(ESC & "{" & ChrW(1), cheque)
         ' Each of the 36 rows holds one column of the four lines, the last column first.
-        Dim rows() As String = cheque.Split(LF).Select(Function(r) r.Substring(r.LastIndexOf(ChrW(0)) + 1)).Where(Function(r) r.Length = 9 AndAlso r.StartsWith("     ")).ToArray
+        Dim rows() As String = cheque.Split(LF).Select(Function(r) r.Substring(Math.Max(0, r.Length - 9))).Where(Function(r) r.Length = 9 AndAlso r.StartsWith("     ")).ToArray
         Assert.Equal(36, rows.Length)
         Dim column = Function(j As Integer) New String(rows.Reverse.Select(Function(r) r(8 - j)).ToArray).TrimEnd
         Assert.Equal("     **123,45 EUR**", column(0))
@@ -199,11 +215,11 @@ Public Class TicketPrinterTests
         Using p As New cTicketPrinter
             p.PrintTotal(15, 12.5)
             Dim ticket As String = Written()
-            Assert.Contains(ESC & "!" & ChrW(8) & ChrW(0) & ESC & "a" & ChrW(0) & ChrW(0) & "Total HT" & Space(23) & "12,50 EUR" & LF, ticket)
+            Assert.Contains(ESC & "!" & ChrW(8) & ESC & "a" & ChrW(0) & "Total HT" & Space(23) & "12,50 EUR" & LF, ticket)
             Assert.Contains("Total TTC" & Space(22) & "15,00 EUR" & LF, ticket)
             p.PrintTotal(15)
             ticket = Written().Substring(ticket.Length)
-            Assert.Contains(ESC & "!" & ChrW(48) & ChrW(0) & ESC & "a" & ChrW(0) & ChrW(0) & "Total      15,00 EUR" & LF, ticket)
+            Assert.Contains(ESC & "!" & ChrW(48) & ESC & "a" & ChrW(0) & "Total      15,00 EUR" & LF, ticket)
             Assert.DoesNotContain("HT", ticket)
         End Using
     End Sub

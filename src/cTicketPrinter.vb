@@ -272,15 +272,15 @@ Public Class cTicketPrinter
         'souligné
         If (mode And TicketLineMode.UNDERLINE) Then sMode += 128
 
-        SendCmd(ChrW(27) & "!" & Chr(sMode))
+        SendCmd(charEsc & "!" & Chr(sMode))
 
         'Aligned
         If (mode And TicketLineMode.CENTER) Then
-            SendCmd(ChrW(27) & "a" & ChrW(1))
+            SendCmd(charEsc & "a" & ChrW(1))
         ElseIf (mode And TicketLineMode.RIGHT) Then
-            SendCmd(ChrW(27) & "a" & ChrW(2))
+            SendCmd(charEsc & "a" & ChrW(2))
         Else
-            SendCmd(ChrW(27) & "a" & Chr(0))
+            SendCmd(charEsc & "a" & Chr(0))
         End If
     End Sub
 
@@ -353,10 +353,10 @@ Public Class cTicketPrinter
         If str.Length > nbChar Then str = str.Substring(0, nbChar)
 
         ' In NORMAL mode the label is printed plain and only the amount is emphasized.
-        If mode = 0 Then
+        If mode = TicketLineMode.NORMAL Then
 
             Print(String.Format("{0,-" & nbChar & "} ", str))
-            Print((strAmount) & charLF, TicketLineMode.EMPHASIZED)
+            Print(strAmount & charLF, TicketLineMode.EMPHASIZED)
 
         Else
 
@@ -446,13 +446,13 @@ Public Class cTicketPrinter
 
     Public Sub PrintChq(ByVal montant As Double, ByVal dateChq As String)
         Dim w As Integer = 36
-        SendCmd(ChrW(27) & "c" & Chr(48) & Chr(4))
-        SendCmd(ChrW(27) & "c" & Chr(49) & Chr(4))
-        SendCmd(ChrW(27) & "!" & Chr(0))
-        SendCmd(ChrW(27) & "V" & Chr(1))
+        SendCmd(charEsc & "c" & Chr(48) & Chr(4))
+        SendCmd(charEsc & "c" & Chr(49) & Chr(4))
+        SendCmd(charEsc & "!" & Chr(0))
+        SendCmd(charEsc & "V" & Chr(1))
         ' Mirrored printing, used together with the 90° rotation above for the cheque layout.
-        SendCmd(ChrW(27) & "{" & Chr(1))                'mirroir
-        SendCmd(ChrW(27) & "!" & Chr(&H20))
+        SendCmd(charEsc & "{" & Chr(1))                'mirroir
+        SendCmd(charEsc & "!" & Chr(&H20))
         Dim ligne(4) As String
         Dim strMontant As String
         If gTicketOptMgr.ForceASCIIPrinter Then

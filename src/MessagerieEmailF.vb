@@ -99,8 +99,8 @@ Public Class frmMailEdit
             DialogResult = System.Windows.Forms.DialogResult.None
             Return
         End If
-        ' Category 5 skips the e-mail format check.
-        If CByte(cbCategory.SelectedIndex) <> 5 AndAlso Not cTools.IsEmail(tbAddress.Text) Then
+        ' The fax category skips the e-mail format check.
+        If cbCategory.SelectedIndex <> slBase.TypeMail.Fax AndAlso Not cTools.IsEmail(tbAddress.Text) Then
             SyvozaMessage.Show("L'adresse e-mail n'est pas dans le bon format !", "Erreur de saisie")
             DialogResult = System.Windows.Forms.DialogResult.None
             Return

@@ -28,7 +28,7 @@ Public Class FilterTests
     End Function
 
     <Fact>
-    Public Sub J5_FiltersListTheDatabaseTickTheChoicesAndReturnTheTickedIds()
+    Public Sub FiltersListTheDatabaseTickTheChoicesAndReturnTheTickedIds()
         gGlobalOptions.ShowFourn = True
         Dim suppliers As String = Nothing, categories As String = Nothing
         WhenShown("frmRecherchePostFilter", Sub(f)

@@ -17,7 +17,7 @@ Public Class MailEditTests
     End Sub
 
     <Fact>
-    Public Sub J4_ContactsAreCheckedThenAddedOrWrittenBack()
+    Public Sub ContactsAreCheckedThenAddedOrWrittenBack()
         Dim book As New C1.Data.C1DataView(Me.book, "description")
         Dim messages As New List(Of Func(Of String)), openAfterEachRefusal As Boolean = True, categories As String() = Nothing
         WhenShown("frmMailEdit", Sub(f)

@@ -2,7 +2,7 @@ Public Class MailTests
     Inherits DialogTest
 
     <Fact>
-    Public Sub J1_ContentIsRememberedUnlessTheCallerSuppliesIt()
+    Public Sub ContentIsRememberedUnlessTheCallerSuppliesIt()
         Dim instructionsShown As New List(Of Boolean), title As String = "Relance " & Guid.NewGuid.ToString
         WhenShown("frmMailContent", Sub(f)
                                         Find(Of TextBox)(f, "tbMailTitle").Text = title
@@ -41,7 +41,7 @@ Public Class MailTests
     End Sub
 
     <Fact>
-    Public Sub J2_OptionsAreSavedOnOkAndABadPortKeepsTheDialogOpen()
+    Public Sub OptionsAreSavedOnOkAndABadPortKeepsTheDialogOpen()
         MyPoste.SMTPServer = "ancien"
         MyPoste.SMTPPort = 25
         MyPoste.SMTPUseAuth = False
@@ -81,7 +81,7 @@ Public Class MailTests
     End Sub
 
     <Fact>
-    Public Sub J3_TestMailReachesTheServerAndAFailedSendIsReported()
+    Public Sub TestMailReachesTheServerAndAFailedSendIsReported()
         Dim log As String = IO.Path.Combine(IO.Path.GetTempPath(), "syvoza-smtpd.log")
         Dim subject As String = "Test d'envoi Syvoza"
         Dim before As Integer = CountOf(log, subject)

@@ -9,7 +9,7 @@ Public Class PanelTests
     End Class
 
     <Fact>
-    Public Sub J6_RefreshDataRequeriesThePanelThatOverridesIt()
+    Public Sub RefreshDataRequeriesThePanelThatOverridesIt()
         Dim panel As New ArticlePanel
         Dim basePanel As ucBasePanelControl = panel
         basePanel.RefreshData()

@@ -43,7 +43,7 @@ Public Class TicketPrinterTests
     End Function
 
     <Fact>
-    Public Sub J7_TicketGoesToTheUsbPrinterAsWrittenAfterItsImage()
+    Public Sub TicketGoesToTheUsbPrinterAsWrittenAfterItsImage()
         gTicketOptMgr.LblTicket(1) = "CAVE SYVOZA"
         gTicketOptMgr.LblTicket(6) = "Merci de votre visite"
         Dim image As String = IO.Path.Combine(Application.StartupPath, "TicketImage.bmp")
@@ -76,7 +76,7 @@ Public Class TicketPrinterTests
     End Sub
 
     <Fact>
-    Public Sub J7_ScreenTicketIsShownWithoutEscCommands()
+    Public Sub ScreenTicketIsShownWithoutEscCommands()
         gTicketOptMgr.UseUSBPrinter = False
         gTicketOptMgr.PortName = "SCR"
         Dim shown As String = IO.Path.Combine(IO.Path.GetTempPath(), "notepad.log")
@@ -92,7 +92,7 @@ Public Class TicketPrinterTests
     End Sub
 
     <Fact>
-    Public Sub J8_DrawerPulseReachesThePrinterAfterTheTicketAlone()
+    Public Sub DrawerPulseReachesThePrinterAfterTheTicketAlone()
         Using p As New cTicketPrinter
             p.PrintLn("Vin rouge")
             p.EndTicket()
@@ -115,7 +115,7 @@ Public Class TicketPrinterTests
     End Sub
 
     <Fact>
-    Public Sub J9_ChequeIsPrintedRotatedAndMirrored()
+    Public Sub ChequeIsPrintedRotatedAndMirrored()
         gTicketOptMgr.OrdreCheque = "Cave Syvoza"
         gTicketOptMgr.VilleCheque = "Lyon"
         Using p As New cTicketPrinter
@@ -136,7 +136,7 @@ Public Class TicketPrinterTests
     End Sub
 
     <Fact>
-    Public Sub J10_ErrorsNameThePortOrTheUsbPrinter()
+    Public Sub ErrorsNameThePortOrTheUsbPrinter()
         Dim messages As New List(Of Func(Of String))
         messages.Add(NextMessage())
         cTicketPrinter.DisplayPrinterError()
